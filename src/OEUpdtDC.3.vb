@@ -181,6 +181,7 @@ Partial Public Class OEUpdtDC
             mQuery = mQuery & "updtdate='" & Format(Now, "yyyy/MM/dd hh:mm") & "' "
             mQuery = mQuery & "where vochtype='" & Replace(vochtype.Text, "'", "''") & "' and vochno='" & Replace(vochno.Text, "'", "''") & "' and brancode=" & Val(brancode.Text) & " "
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
+            If Len(Trim(mErrMessage)) <= 0 Then mErrMessage = exec_sql(dsnCompType, dsnCompStr, "update glmast" & sYearTag & " set refno=@p0 where brancode=@p1 and vochtype=@p2 and vochno=@p3", Trim(refno.Text), Val(brancode.Text), vochtype.Text, vochno.Text)
             If Len(Trim(mErrMessage)) > 0 Then
                 MsgBox(mQuery & " - " & mErrMessage)
                 Exit Sub

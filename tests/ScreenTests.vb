@@ -1,0 +1,140 @@
+''' <summary>The DC screen's main jobs: open, show, enter, save, edit, cancel, switch branch.</summary>
+Public Class ScreenTests
+    Const StoredDc As String = "25/RT-MS/0001"
+
+    ''' <summary>New, with the document date set and each line as item, cartons, loose.</summary>
+    Friend Shared Sub NewDc(ByVal s As Screen, ByVal customer As String, ParamArray lines()() As String)
+        s.Click("cmdNew")
+        s.Ctl(Of DateTimePicker)("vochdate").Value = #8/10/2026#
+        s.Ctl(Of TextBox)("corrcode").Text = customer
+        For Each line In lines
+            s.Ctl(Of Button)("BAdd1").PerformClick()
+            s.Type(s.Grid.Rows.Count - 1, "itemcode", line(0))
+            s.Type(s.Grid.Rows.Count - 1, "qtyc", line(1))
+            s.Type(s.Grid.Rows.Count - 1, "qtyp", line(2))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub OpensWithItsLists()
+        Using s As New Screen()
+            Assert.Equal("Main Store", s.Ctl(Of ComboBox)("locadesc").Text)
+            Assert.Equal(2, s.Ctl(Of ComboBox)("sunitdesc").Items.Count)
+            Assert.Equal(2, s.Ctl(Of ComboBox)("sperdesc").Items.Count)
+            Assert.Equal("", s.Text("vochno"))
+            Assert.True(s.Ctl(Of ToolStrip)("ToolStrip").Items("cmdNew").Enabled)
+            Assert.False(s.Ctl(Of ToolStrip)("ToolStrip").Items("cmdEdt").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StoredDcOpensByLinkDoc()
+        Using s As New Screen(StoredDc)
+            Assert.Equal(StoredDc, s.Text("vochno"))
+            Assert.Equal("Alpha Stores", s.Text("prtyname"))
+            Assert.Equal("PO-77", s.Text("refno"))
+            Assert.Equal("101", CStr(s.Grid.Rows(0).Cells("itemcode").Value))
+            Assert.Equal("30", s.Text("tqty"))
+            Assert.True(s.Ctl(Of ToolStrip)("ToolStrip").Items("cmdEdt").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NewDcIsNumberedAndSaved()
+        Using s As New Screen()
+            NewDc(s, "C002", {"101", "2", "6"}, {"102", "1", "0"})
+            s.Ctl(Of TextBox)("refno").Text = "PO-9"
+            Assert.Equal("40", s.Text("tqty"))
+            s.Click("cmdSav")
+            Assert.Empty(s.Seen)
+            Assert.Equal("26/RT-MS/0001", s.Text("vochno"))
+            Assert.Equal("Beta Traders", s.Text("prtyname"))
+            Dim dc = "vochtype='DC' and vochno='26/RT-MS/0001'"
+            Assert.Equal("PO-9", s.Query("select refno from glmast where " & dc).Rows(0)(0))
+            Assert.Equal("101:30:1500|102:10:800", String.Join("|", s.Query("select itemcode,qty,costamnt from ictran where " & dc & " order by tranno").Rows.Cast(Of DataRow).Select(Function(r) r(0) & ":" & r(1) & ":" & r(2))))
+            Assert.Equal("B-T01:30|B-S01:10", String.Join("|", s.Query("select batchid,batchqty from icbatchtran where " & dc & " order by itemcode").Rows.Cast(Of DataRow).Select(Function(r) r(0) & ":" & r(1))))
+            Assert.Equal("5101:2300:0|1301:0:2300", String.Join("|", s.Query("select acctcode,dramount,cramount from gltran where " & dc & " order by tranno").Rows.Cast(Of DataRow).Select(Function(r) r(0) & ":" & r(1) & ":" & r(2))))
+            Assert.True(s.Ctl(Of ToolStrip)("ToolStrip").Items("cmdEdt").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditKeepsTheNumberAndReplacesTheLines()
+        Using s As New Screen(StoredDc)
+            s.Click("cmdEdt")
+            s.Type(0, "qtyc", "1")
+            s.Ctl(Of Button)("BAdd1").PerformClick()
+            s.Type(1, "itemcode", "103")
+            s.Type(1, "qtyp", "3")
+            s.Click("cmdSav")
+            Assert.Empty(s.Seen)
+            Assert.Equal(StoredDc, s.Text("vochno"))
+            Dim dc = "vochtype='DC' and vochno='" & StoredDc & "'"
+            Assert.Equal("101:18|103:3", String.Join("|", s.Query("select itemcode,qty from ictran where " & dc & " order by tranno").Rows.Cast(Of DataRow).Select(Function(r) r(0) & ":" & r(1))))
+            Assert.Equal(2, s.Query("select * from icbatchtran where " & dc).Rows.Count)
+            Assert.Equal(1, s.Query("select * from glmast where vochtype='DC'").Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeleteCancelsAndRebuildsItemStock()
+        Using s As New Screen(StoredDc)
+            s.Reply("Yes") : s.Reply("OK")
+            s.Click("cmdDel")
+            Assert.Equal({"Are You Sure, Cancel this document ?", "Document Cancelled Seccessfully!"}, s.Seen)
+            Dim dc = "vochtype='DC' and vochno='" & StoredDc & "'"
+            Assert.Equal(1, s.Query("select iscancel from glmast where " & dc).Rows(0)(0))
+            Assert.Equal(1, s.Query("select iscancel from ictran where " & dc).Rows(0)(0))
+            Assert.Equal(-30.0, s.Query("select stockqty from icitemstock where " & dc).Rows(0)(0))
+            Assert.Equal(0, s.Query("select * from gltran where " & dc).Rows.Count)
+            Assert.Equal("", s.Text("vochno"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ItemCodeIsCheckedAndCartonsMakeTheQuantity()
+        Using s As New Screen()
+            NewDc(s, "C001")
+            s.Ctl(Of Button)("BAdd1").PerformClick()
+            s.Type(0, "itemcode", "104")
+            Assert.Equal("Invalid Code, please enter a valid one!", s.Message)
+            s.Type(0, "itemcode", "101")
+            Assert.Equal("Tea 200g", s.Grid.Rows(0).Cells("itemdesc").Value)
+            Assert.Equal("210", s.Text("stockqty"))
+            s.Type(0, "qtyc", "3")
+            s.Type(0, "qtyp", "5")
+            Assert.Equal(41.0, CDbl(s.Grid.Rows(0).Cells("qty").Value))
+            Assert.Equal("41", s.Text("tqty"))
+            s.Ctl(Of Button)("BDel1").PerformClick()
+            Assert.Equal("0", s.Text("tqty"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SwitchBranchReloadsUnderTheChosenBranch()
+        Using s As New Screen(StoredDc)
+            s.Pick("brancode", "2")
+            s.Click("cmdSwBranch")
+            Assert.Equal("2", s.Text("brancode"))
+            Assert.Equal("", s.Text("prtyname"))
+            Assert.Equal(0, s.Grid.Rows.Count)
+            Assert.False(s.Ctl(Of ToolStrip)("ToolStrip").Items("cmdEdt").Enabled)
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData("", "C001", "0", "", "Quantity not exist, Document cannot be Saved!")>
+    <InlineData("", "", "2", "", "Invalid Party Code, Document cannot be Saved!")>
+    <InlineData("update adposting set postdate='20260810'", "C001", "2", "", "Cannot enter transactions in Posted Period")>
+    <InlineData("update adsetup set systchck='20260810'", "C001", "2", "", "Contact System Administrator, there is a technical issue!")>
+    <InlineData("", "C001", "30", "1", "Item : 101 -- has InSufficient Stock in balance -- cannot proceed!")>
+    Public Sub SaveIsRefused(ByVal setup As String, ByVal customer As String, ByVal cartons As String, ByVal stockCheck As String, ByVal message As String)
+        Using s As New Screen()
+            If setup <> "" Then s.Exec(setup)
+            sStockCheck = Val(stockCheck)
+            NewDc(s, customer, {"101", cartons, "0"})
+            s.Click("cmdSav")
+            Assert.Equal({message}, s.Seen)
+        End Using
+    End Sub
+End Class
