@@ -14,6 +14,7 @@ Public Module Common
     Public sMenudesc As String
     Public sAccess As String
     Public sFormpara As String
+    Public sQuoteType As String
     Public sLinkDoc As String = ""
     Public sBranCode As String
     Public snoofbranches As Integer
@@ -87,10 +88,14 @@ Public Module Common
                 sQuery = "select itemcode,itemdesc,pkngunit,packsize,measunit from icitems" & sYearTag & " where (iscancel is null or iscancel<=0) and (inactive is null or inactive<=0)"
             Case "brancode"
                 sQuery = "select brancode,branname from adbranch where (iscancel is null or iscancel<=0)"
+            Case "corrcode"
+                sQuery = "select acctcode as corrcode,acctdesc,telno from glaccts" & sYearTag & " where iscust=1 and (iscancel is null or iscancel<=0)"
+            Case "vochno", "squoteno"
+                sQuery = "select vochno as " & LCase(sField) & ",vochdate,corrcode,prtyname,iscancel from glmast" & sYearTag
             Case Else
                 Return ""
         End Select
-        If Len(Trim(sFilter)) > 0 Then sQuery = sQuery & " and " & sFilter
+        If Len(Trim(sFilter)) > 0 Then sQuery = sQuery & IIf(InStr(sQuery, " where ") > 0, " and ", " where ") & sFilter
         Dim dt As DataTable = getdata(dsnCompType, dsnCompStr, sQuery & " order by 1", args)
 
         Using frmHelp As New Form, grdHelp As New DataGridView, cmdOk As New Button

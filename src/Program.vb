@@ -15,6 +15,7 @@ Module Program
         sMenudesc = cfg("sMenudesc")
         sAccess = cfg("sAccess")
         sFormpara = cfg("sFormpara")
+        sQuoteType = cfg("sQuoteType")
         sLinkDoc = cfg("sLinkDoc")
         sBranCode = cfg("sBranCode")
         snoofbranches = Val(cfg("snoofbranches"))

@@ -27,7 +27,7 @@ Public Class Screen
         End Using
         dsnCompType = "MYSQL" : dsnCompStr = TestDb : sYearTag = ""
         sUserId = "TESTER" : sCompName = "Test Co." : sMenudesc = "Delivery Challan" : sAccess = access
-        sFormpara = "DC" : sLinkDoc = linkDoc : sBranCode = "1" : snoofbranches = 2 : sStockCheck = 0
+        sFormpara = "DC" : sQuoteType = "SQ" : sLinkDoc = linkDoc : sBranCode = "1" : snoofbranches = 2 : sStockCheck = 0
         sDTDefaultFMT = "yyyy/MM/dd" : sDtQuery = "yyyy-MM-dd" : sdtqueryiso = "yyyyMMdd"
         Form = New OEUpdtDC
         Form.Show()
@@ -63,6 +63,15 @@ Public Class Screen
         Assert.True(item.Enabled, name & " is disabled")
         item.PerformClick()
         Application.DoEvents()
+    End Sub
+
+    ' A real click or key press through the X server (xdotool); then the screen's events run.
+    Public Sub XInput(ByVal args As String)
+        Process.Start("xdotool", args).WaitForExit()
+        For i = 1 To 20
+            Threading.Thread.Sleep(20)
+            Application.DoEvents()
+        Next
     End Sub
 
     Public ReadOnly Property Grid As DataGridView

@@ -28,3 +28,10 @@ insert into ictran (brancode,vochtype,vochno,tranno,vochdate,locacode,itemcode,i
  (1,'DC','25/RT-MS/0001',1,'2025-08-05',1,101,'Tea 200g',0,30,2,6,-30,50,1500,1,'C',-1,'','',0);
 insert into icbatchtran values (1,'DC','25/RT-MS/0001','2025-08-05',1,1,101,'B-T01',30,-1,0);
 insert into gltran values (1,'DC','25/RT-MS/0001','2025-08-05',1,'5101',1500,0,0),(1,'DC','25/RT-MS/0001','2025-08-05',2,'1301',0,1500,0);
+-- Two sales quotations to pick; their lines move no stock.
+insert into glmast (brancode,vochtype,vochno,vochdate,corrcode,prtyname,telno,spercode,sperdesc,iscancel) values
+ (1,'SQ','SQ-0001','2026-07-20','C003','Gamma Mart','0300-3333333','S02','Bina Rao',0),
+ (1,'SQ','SQ-0002','2026-07-25','C002','Beta Traders','0300-2222222','S01','Ahmed Ali',0);
+insert into ictran (brancode,vochtype,vochno,tranno,vochdate,itemcode,itemdesc,qty,stcktran,drcrsign,iscancel) values
+ (1,'SQ','SQ-0001',1,'2026-07-20',101,'Tea 200g',60,0,0,0),(1,'SQ','SQ-0001',2,'2026-07-20',102,'Sugar 1kg',20,0,0,0),
+ (1,'SQ','SQ-0002',1,'2026-07-25',103,'Rice 5kg',8,0,0,0);
