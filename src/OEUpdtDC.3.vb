@@ -507,4 +507,31 @@ Partial Public Class OEUpdtDC
             ActiForm()
         End If
     End Sub
+
+    Private Sub cmdPrvw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrvw.Click
+        PrintDC("ORIGINAL")
+    End Sub
+
+    Private Sub cmdPrnt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrnt.Click
+        PrintDC("DUPLICATE")
+    End Sub
+
+    ''' <summary>
+    ''' Prints the shown DC, its header from glmast with each of its lines, marked as the original or
+    ''' the duplicate copy.
+    ''' </summary>
+    Private Sub PrintDC(ByVal sCopyType As String)
+        mQuery = "select a.vochno,a.vochdate,a.locadesc,a.sunitdesc,a.squoteno,a.corrcode,a.prtyname,a.telno,a.sperdesc,a.refno,a.remarks,"
+        mQuery = mQuery & "b.tranno,b.itemcode,b.itemdesc,c.pkngunit,c.packsize,c.measunit,b.qtyc,b.qtyp,b.qty,b.itemremarks "
+        mQuery = mQuery & "from glmast" & sYearTag & " a inner join ictran" & sYearTag & " b on b.brancode=a.brancode and b.vochtype=a.vochtype and b.vochno=a.vochno "
+        mQuery = mQuery & "left join icitems" & sYearTag & " c on c.itemcode=b.itemcode "
+        mQuery = mQuery & "where a.brancode=@p0 and a.vochtype=@p1 and a.vochno=@p2 order by b.tranno"
+        Dim rptDoc As New ReportDocument
+        rptDoc.Load(IO.Path.Combine(Application.StartupPath, "OEUpdtDC.rpt"))
+        rptDoc.SetDataSource(getdata(dsnCompType, dsnCompStr, mQuery, Val(brancode.Text), vochtype.Text, vochno.Text))
+        rptDoc.SetParameterValue("CompName", sCompName)
+        rptDoc.SetParameterValue("CopyType", sCopyType)
+        rptDoc.PrintOptions.PaperOrientation = PaperOrientation.Portrait
+        rptDoc.PrintToPrinter(1, False, 0, 0)
+    End Sub
 End Class
