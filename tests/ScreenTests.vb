@@ -107,6 +107,15 @@ Public Class ScreenTests
             Assert.Equal("41", s.Text("tqty"))
             s.Ctl(Of Button)("BDel1").PerformClick()
             Assert.Equal("0", s.Text("tqty"))
+
+            s.Ctl(Of Button)("BAdd1").PerformClick()
+            s.Pick("itemcode", "102")
+            s.Type(0, "itemcode", "?")
+            Assert.Equal("102 Sugar 1kg", s.Grid.Rows(0).Cells("itemcode").Value & " " & s.Grid.Rows(0).Cells("itemdesc").Value)
+            Dim p = s.Grid.PointToScreen(s.Grid.GetCellDisplayRectangle(s.Grid.Columns("h_itemcode").Index, 0, False).Location)
+            s.Pick("itemcode", "103")
+            s.XInput("mousemove " & (p.X + 5) & " " & (p.Y + 5) & " click 1")
+            Assert.Equal("103 Rice 5kg", s.Grid.Rows(0).Cells("itemcode").Value & " " & s.Grid.Rows(0).Cells("itemdesc").Value)
         End Using
     End Sub
 
