@@ -13,10 +13,7 @@ Partial Public Class OEUpdtDC
     ''' Lines are added with Add-Row only.
     ''' </summary>
     Private Sub PopDataGridView1()
-        mQuery = "select b.tranno,b.itemcode,c.itemdesc,c.packsize,c.pkngunit,c.measunit,b.sqtno,b.sqtqty,b.qtyc,b.qtyp,b.qty,b.itemremarks "
-        mQuery = mQuery & "from ictran" & sYearTag & " b left join icitems" & sYearTag & " c on c.itemcode=b.itemcode "
-        mQuery = mQuery & "where b.brancode=@p0 and b.vochtype=@p1 and b.vochno=@p2 order by b.tranno"
-        Dim dt As DataTable = getdata(dsnCompType, dsnCompStr, mQuery, Val(brancode.Text), vochtype.Text, vochno.Text)
+        Dim dt As DataTable = GetLines(vochtype.Text, vochno.Text)
         Dim dtLines As DataTable = dt.Clone()
         dtLines.Columns("itemcode").DataType = GetType(String)
         For Each dc As DataColumn In dtLines.Columns
@@ -32,6 +29,14 @@ Partial Public Class OEUpdtDC
         End If
         DataGridView1.Columns("h_itemcode").DisplayIndex = DataGridView1.Columns("itemcode").DisplayIndex + 1
     End Sub
+
+    ' The lines of a document of this branch, each with its item's packing.
+    Private Function GetLines(ByVal mvochtype As String, ByVal mvochno As String) As DataTable
+        mQuery = "select b.tranno,b.itemcode,c.itemdesc,c.packsize,c.pkngunit,c.measunit,b.sqtno,b.sqtqty,b.qtyc,b.qtyp,b.qty,b.itemremarks "
+        mQuery = mQuery & "from ictran" & sYearTag & " b left join icitems" & sYearTag & " c on c.itemcode=b.itemcode "
+        mQuery = mQuery & "where b.brancode=@p0 and b.vochtype=@p1 and b.vochno=@p2 order by b.tranno"
+        Return getdata(dsnCompType, dsnCompStr, mQuery, Val(brancode.Text), mvochtype, mvochno)
+    End Function
 
     Private Sub BAdd1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BAdd1.Click
         Dim dt As DataTable = DataGridView1.DataSource

@@ -87,10 +87,7 @@ Partial Public Class OEUpdtDC
         sperdesc.SelectedValue = dtTemp.Rows(0).Item("spercode") & ""
         spercode.Text = dtTemp.Rows(0).Item("spercode") & ""
 
-        mQuery = "select b.itemcode,c.itemdesc,c.packsize,c.pkngunit,c.measunit,b.qty "
-        mQuery = mQuery & "from ictran" & sYearTag & " b left join icitems" & sYearTag & " c on c.itemcode=b.itemcode "
-        mQuery = mQuery & "where b.brancode=@p0 and b.vochtype=@p1 and b.vochno=@p2 order by b.tranno"
-        Dim dtQuote As DataTable = getdata(dsnCompType, dsnCompStr, mQuery, Val(brancode.Text), sQuoteType, res)
+        Dim dtQuote As DataTable = GetLines(sQuoteType, res)
         Dim dtLines As DataTable = DataGridView1.DataSource
         dtLines.Rows.Clear()
         For Each dr As DataRow In dtQuote.Rows
