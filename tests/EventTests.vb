@@ -2,10 +2,6 @@
 Public Class EventTests
     Const StoredDc As String = "25/RT-MS/0001"
 
-    Private Function Enabled(ByVal s As Screen, ByVal name As String) As Boolean
-        Return s.Ctl(Of ToolStrip)("ToolStrip").Items(name).Enabled
-    End Function
-
     <Fact>
     Public Sub CloseClosesTheScreen()
         Using s As New Screen()
@@ -22,14 +18,14 @@ Public Class EventTests
             s.Click("cmdRev")
             Assert.Equal(StoredDc, s.Text("vochno"))
             Assert.Equal("30", s.Text("tqty"))
-            Assert.True(Enabled(s, "cmdEdt") And Not Enabled(s, "cmdSav"))
+            Assert.True(s.Enabled("cmdEdt") And Not s.Enabled("cmdSav"))
 
             ScreenTests.NewDc(s, "C002", {"102", "1", "0"})
             s.Click("cmdRev")
             Assert.Equal("", s.Text("vochno"))
             Assert.Equal("", s.Text("corrcode"))
             Assert.Equal(0, s.Grid.Rows.Count)
-            Assert.True(Enabled(s, "cmdNew") And Not Enabled(s, "cmdSav") And Not Enabled(s, "cmdEdt"))
+            Assert.True(s.Enabled("cmdNew") And Not s.Enabled("cmdSav") And Not s.Enabled("cmdEdt"))
             Assert.Equal(1, s.Query("select * from glmast where vochtype='DC'").Rows.Count)
         End Using
     End Sub
@@ -89,8 +85,8 @@ Public Class EventTests
             s.Click("cmdSav")
             Assert.Empty(s.Seen)
             Dim dc = "vochtype='DC' and vochno='" & s.Text("vochno") & "'"
-            Assert.Equal("SQ-0001:C003:S02", String.Join(":", s.Query("select squoteno,corrcode,spercode from glmast where " & dc).Rows(0).ItemArray))
-            Assert.Equal("101:SQ-0001:60:24|102:SQ-0001:20:4", String.Join("|", s.Query("select itemcode,sqtno,sqtqty,qty from ictran where " & dc & " order by tranno").Rows.Cast(Of DataRow).Select(Function(r) String.Join(":", r.ItemArray))))
+            Assert.Equal("SQ-0001:C003:S02", s.Rows("select squoteno,corrcode,spercode from glmast where " & dc))
+            Assert.Equal("101:SQ-0001:60:24|102:SQ-0001:20:4", s.Rows("select itemcode,sqtno,sqtqty,qty from ictran where " & dc & " order by tranno"))
         End Using
     End Sub
 

@@ -43,6 +43,11 @@ Public Class Screen
         Return getdata(dsnCompType, dsnCompStr, sql)
     End Function
 
+    ' A query's rows as "a:b|c:d".
+    Public Function Rows(ByVal sql As String) As String
+        Return String.Join("|", Query(sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join(":", r.ItemArray)))
+    End Function
+
     Public Function Ctl(Of T As Control)(ByVal name As String) As T
         Return Form.Controls.Find(name, True)(0)
     End Function
@@ -58,10 +63,13 @@ Public Class Screen
         End Get
     End Property
 
+    Public Function Enabled(ByVal name As String) As Boolean
+        Return Ctl(Of ToolStrip)("ToolStrip").Items(name).Enabled
+    End Function
+
     Public Sub Click(ByVal name As String)
-        Dim item As ToolStripItem = Ctl(Of ToolStrip)("ToolStrip").Items(name)
-        Assert.True(item.Enabled, name & " is disabled")
-        item.PerformClick()
+        Assert.True(Enabled(name), name & " is disabled")
+        Ctl(Of ToolStrip)("ToolStrip").Items(name).PerformClick()
         Application.DoEvents()
     End Sub
 

@@ -22,8 +22,8 @@ Public Class ScreenTests
             Assert.Equal(2, s.Ctl(Of ComboBox)("sunitdesc").Items.Count)
             Assert.Equal(2, s.Ctl(Of ComboBox)("sperdesc").Items.Count)
             Assert.Equal("", s.Text("vochno"))
-            Assert.True(s.Ctl(Of ToolStrip)("ToolStrip").Items("cmdNew").Enabled)
-            Assert.False(s.Ctl(Of ToolStrip)("ToolStrip").Items("cmdEdt").Enabled)
+            Assert.True(s.Enabled("cmdNew"))
+            Assert.False(s.Enabled("cmdEdt"))
         End Using
     End Sub
 
@@ -35,7 +35,7 @@ Public Class ScreenTests
             Assert.Equal("PO-77", s.Text("refno"))
             Assert.Equal("101", CStr(s.Grid.Rows(0).Cells("itemcode").Value))
             Assert.Equal("30", s.Text("tqty"))
-            Assert.True(s.Ctl(Of ToolStrip)("ToolStrip").Items("cmdEdt").Enabled)
+            Assert.True(s.Enabled("cmdEdt"))
         End Using
     End Sub
 
@@ -51,10 +51,10 @@ Public Class ScreenTests
             Assert.Equal("Beta Traders", s.Text("prtyname"))
             Dim dc = "vochtype='DC' and vochno='26/RT-MS/0001'"
             Assert.Equal("PO-9", s.Query("select refno from glmast where " & dc).Rows(0)(0))
-            Assert.Equal("101:30:1500|102:10:800", String.Join("|", s.Query("select itemcode,qty,costamnt from ictran where " & dc & " order by tranno").Rows.Cast(Of DataRow).Select(Function(r) r(0) & ":" & r(1) & ":" & r(2))))
-            Assert.Equal("B-T01:30|B-S01:10", String.Join("|", s.Query("select batchid,batchqty from icbatchtran where " & dc & " order by itemcode").Rows.Cast(Of DataRow).Select(Function(r) r(0) & ":" & r(1))))
-            Assert.Equal("5101:2300:0|1301:0:2300", String.Join("|", s.Query("select acctcode,dramount,cramount from gltran where " & dc & " order by tranno").Rows.Cast(Of DataRow).Select(Function(r) r(0) & ":" & r(1) & ":" & r(2))))
-            Assert.True(s.Ctl(Of ToolStrip)("ToolStrip").Items("cmdEdt").Enabled)
+            Assert.Equal("101:30:1500|102:10:800", s.Rows("select itemcode,qty,costamnt from ictran where " & dc & " order by tranno"))
+            Assert.Equal("B-T01:30|B-S01:10", s.Rows("select batchid,batchqty from icbatchtran where " & dc & " order by itemcode"))
+            Assert.Equal("5101:2300:0|1301:0:2300", s.Rows("select acctcode,dramount,cramount from gltran where " & dc & " order by tranno"))
+            Assert.True(s.Enabled("cmdEdt"))
         End Using
     End Sub
 
@@ -70,7 +70,7 @@ Public Class ScreenTests
             Assert.Empty(s.Seen)
             Assert.Equal(StoredDc, s.Text("vochno"))
             Dim dc = "vochtype='DC' and vochno='" & StoredDc & "'"
-            Assert.Equal("101:18|103:3", String.Join("|", s.Query("select itemcode,qty from ictran where " & dc & " order by tranno").Rows.Cast(Of DataRow).Select(Function(r) r(0) & ":" & r(1))))
+            Assert.Equal("101:18|103:3", s.Rows("select itemcode,qty from ictran where " & dc & " order by tranno"))
             Assert.Equal(2, s.Query("select * from icbatchtran where " & dc).Rows.Count)
             Assert.Equal(1, s.Query("select * from glmast where vochtype='DC'").Rows.Count)
         End Using
@@ -127,7 +127,7 @@ Public Class ScreenTests
             Assert.Equal("2", s.Text("brancode"))
             Assert.Equal("", s.Text("prtyname"))
             Assert.Equal(0, s.Grid.Rows.Count)
-            Assert.False(s.Ctl(Of ToolStrip)("ToolStrip").Items("cmdEdt").Enabled)
+            Assert.False(s.Enabled("cmdEdt"))
         End Using
     End Sub
 
