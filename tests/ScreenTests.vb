@@ -77,6 +77,26 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
+    Public Sub DeletedLineStaysOutAfterAddRowAndSave()
+        Using s As New Screen(StoredDc)
+            s.Click("cmdEdt")
+            s.Ctl(Of Button)("BAdd1").PerformClick()
+            s.Type(1, "itemcode", "103")
+            s.Type(1, "qtyp", "3")
+            s.Click("cmdSav")
+            s.Click("cmdEdt")
+            s.Grid.CurrentCell = s.Grid.Rows(1).Cells("itemcode")
+            s.Ctl(Of Button)("BDel1").PerformClick()
+            Assert.Equal("30", s.Text("tqty"))
+            s.Ctl(Of Button)("BAdd1").PerformClick()
+            Assert.Equal("", CStr(s.Grid.Rows(1).Cells("itemcode").Value & ""))
+            s.Click("cmdSav")
+            Assert.Empty(s.Seen)
+            Assert.Equal("101:30", s.Rows("select itemcode,qty from ictran where vochtype='DC' and vochno='" & StoredDc & "' order by tranno"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DeleteCancelsAndRebuildsItemStock()
         Using s As New Screen(StoredDc)
             s.Reply("Yes") : s.Reply("OK")
