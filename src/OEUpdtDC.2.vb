@@ -217,7 +217,7 @@ Partial Public Class OEUpdtDC
                     mQuery = "Update glmast" & sYearTag & " set "
                     mQuery += "iscancel=1,"
                     mQuery += "cancuser='" & Replace(sUserId, "'", "''") & "',"
-                    mQuery += "cancdate='" & Format(Now, "yyyy/MM/dd hh:mm") & "' "
+                    mQuery += "cancdate='" & Format(Now, "yyyy/MM/dd HH:mm") & "' "
                     mQuery += "Where vochtype='" & Replace(vochtype.Text, "'", "''") & "' and " &
                     "vochno='" & Replace(vochno.Text, "'", "''") & "' and brancode=" & Val(brancode.Text) & " "
                     mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
@@ -253,14 +253,13 @@ Partial Public Class OEUpdtDC
                     mQuery = "insert into icitemstock(brancode,vochtype,vochno,locacode,itemcode,stockqty,iscancel) "
                     ' qty*drcrsign gives the signed stock movement. For example, qty 5 with
                     ' drcrsign -1 stores -5.
-                    mQuery += "select brancode,vochtype,vochno,locacode,itemcode,qty*drcrsign,0 from ictran " &
+                    mQuery += "select brancode,vochtype,vochno,locacode,itemcode,qty*drcrsign,0 from ictran" & sYearTag & " " &
                              "Where vochtype='" & Replace(vochtype.Text, "'", "''") & "' and " &
                              "vochno='" & Replace(vochno.Text, "'", "''") & "' and brancode=" & Val(brancode.Text) & " "
                     mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
                 End If
-                ' This runs whatever mErrMessage holds, so the ledger link is removed even when an
-                ' earlier step failed.
-                RemoveGLLink(brancode.Text, vochtype.Text, vochno.Text)
+                ' The ledger link is removed only when every step above went through.
+                If Len(Trim(mErrMessage)) <= 0 Then RemoveGLLink(brancode.Text, vochtype.Text, vochno.Text)
                 If Len(Trim(mErrMessage)) > 0 Then
                     misErrors = misErrors + 1
                     txtMessage.Text = mErrMessage

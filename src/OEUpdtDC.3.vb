@@ -141,13 +141,13 @@ Partial Public Class OEUpdtDC
         End If
         mQuery = "brancode=" & Val(brancode.Text) & " and  vochtype='" & Replace(Trim(vochtype.Text), "'", "''") & "' "
         mQuery = mQuery & "and vochno='" & Replace(Trim(vochno.Text), "'", "''") & "' "
-        If check_tranexist(dsnCompType, dsnCompStr, "glmast", mQuery) = True Then
+        If check_tranexist(dsnCompType, dsnCompStr, "glmast" & sYearTag, mQuery) = True Then
         Else
-            mQuery = "Insert Into glmast(brancode,vochtype,vochno,"
+            mQuery = "Insert Into glmast" & sYearTag & "(brancode,vochtype,vochno,"
             mQuery = mQuery & "iscancel,cancuser,cancdate,entruser,entrdate) "
             mQuery = mQuery & "Values(" & Val(brancode.Text) & ",'" & Replace(vochtype.Text, "'", "''") & "',"
             mQuery = mQuery & "'" & Replace(Trim(vochno.Text), "'", "''") & "',"
-            mQuery = mQuery & "0,'','','" & Replace(sUserId, "'", "''") & "','" & Format(Now, "yyyyMMdd hh:mm") & "'"
+            mQuery = mQuery & "0,'','','" & Replace(sUserId, "'", "''") & "','" & Format(Now, "yyyyMMdd HH:mm") & "'"
             mQuery = mQuery & ")"
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
             If Len(Trim(mErrMessage)) <= 0 Then
@@ -178,7 +178,7 @@ Partial Public Class OEUpdtDC
             mQuery = mQuery & "remarks='" & Trim(Replace(remarks.Text, "'", "")) & "',"
             mQuery = mQuery & "iscancel=0,cancuser='',cancdate=null,"
             mQuery = mQuery & "updtuser='" & Replace(sUserId, "'", "''") & "',"
-            mQuery = mQuery & "updtdate='" & Format(Now, "yyyy/MM/dd hh:mm") & "' "
+            mQuery = mQuery & "updtdate='" & Format(Now, "yyyy/MM/dd HH:mm") & "' "
             mQuery = mQuery & "where vochtype='" & Replace(vochtype.Text, "'", "''") & "' and vochno='" & Replace(vochno.Text, "'", "''") & "' and brancode=" & Val(brancode.Text) & " "
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
             If Len(Trim(mErrMessage)) <= 0 Then mErrMessage = exec_sql(dsnCompType, dsnCompStr, "update glmast" & sYearTag & " set refno=@p0 where brancode=@p1 and vochtype=@p2 and vochno=@p3", Trim(refno.Text), Val(brancode.Text), vochtype.Text, vochno.Text)
@@ -301,6 +301,8 @@ Partial Public Class OEUpdtDC
         If Len(Trim(mErrMessage)) <= 0 And Len(Trim(sTranQuery)) > 0 Then
             mErrMessage = exec_sql(dsnCompType, dsnCompStr, sTranQuery)
             If Len(Trim(mErrMessage)) > 0 Then
+                ' The lines that did go in are taken out again and the old ones made live again.
+                exec_sql(dsnCompType, dsnCompStr, "delete from ictran" & sYearTag & " where iscancel<=0 and brancode=@p0 and vochtype=@p1 and vochno=@p2; update ictran" & sYearTag & " set iscancel=0 where brancode=@p0 and vochtype=@p1 and vochno=@p2", Val(brancode.Text), vochtype.Text, vochno.Text)
                 MsgBox(sTranQuery & " - " & mErrMessage)
                 Exit Sub
             End If
@@ -374,19 +376,19 @@ Partial Public Class OEUpdtDC
                     sbatchid = ""
                     mstockqty = 0
 
-                    If IsDBNull(DataGridView1.Rows(r).Cells("itemcode").Value) Then
+                    If IsDBNull(dtg.Rows(r).Item("itemcode")) Then
                     Else
-                        myitem = Val(DataGridView1.Rows(r).Cells("itemcode").Value)
+                        myitem = Val(dtg.Rows(r).Item("itemcode"))
                     End If
-                    If IsDBNull(DataGridView1.Rows(r).Cells("QTY").Value) Then
+                    If IsDBNull(dtg.Rows(r).Item("QTY")) Then
                     Else
-                        myqty = Val(DataGridView1.Rows(r).Cells("QTY").Value)
+                        myqty = Val(dtg.Rows(r).Item("QTY"))
                     End If
                     msurat = GetCostRate(Val(brancode.Text), myitem, vochtype.Text, vochno.Text)
                     mstockqty = 0
-                    If IsDBNull(DataGridView1.Rows(r).Cells("tranno").Value) Then
+                    If IsDBNull(dtg.Rows(r).Item("tranno")) Then
                     Else
-                        mstockqty = Val(DataGridView1.Rows(r).Cells("tranno").Value)
+                        mstockqty = Val(dtg.Rows(r).Item("tranno"))
                     End If
 
                     '*** (1) Find GRN Stock masters.*****************************************
@@ -397,14 +399,14 @@ Partial Public Class OEUpdtDC
                     mQuery = mQuery & "select dt.batchid,x.batchrate,sum(isnull(dt.batchqty,0)) as batchqty "
                     mQuery = mQuery & "from ("
                     mQuery = mQuery & "select a.batchid,sum(isnull(a.batchqty,0)) as batchqty "
-                    mQuery = mQuery & "from icbatchmast a where (a.iscancel is null or a.iscancel<=0) and a.itemcode=" & myitem & " "
+                    mQuery = mQuery & "from icbatchmast" & sYearTag & " a where (a.iscancel is null or a.iscancel<=0) and a.itemcode=" & myitem & " "
                     mQuery = mQuery & "group by a.batchid "
                     mQuery = mQuery & "union all "
                     mQuery = mQuery & "select a.batchid,sum(isnull(a.batchqty,0)*isnull(a.drcrsign,0)) "
-                    mQuery = mQuery & "from icbatchtran a where (a.iscancel is null or a.iscancel<=0) and a.itemcode=" & myitem & " "
+                    mQuery = mQuery & "from icbatchtran" & sYearTag & " a where (a.iscancel is null or a.iscancel<=0) and a.itemcode=" & myitem & " "
                     mQuery = mQuery & "group by a.batchid "
                     mQuery = mQuery & ") dt "
-                    mQuery = mQuery & "left join icbatchmast x on x.itemcode=" & myitem & " and x.batchid=dt.batchid "
+                    mQuery = mQuery & "left join icbatchmast" & sYearTag & " x on x.itemcode=" & myitem & " and x.batchid=dt.batchid "
                     mQuery = mQuery & "group by dt.batchid,x.batchrate "
                     mQuery = mQuery & "having sum(isnull(dt.batchqty,0))>0 "
                     mQuery = mQuery & "order by 1,2 "

@@ -10,7 +10,8 @@ Partial Public Class OEUpdtDC
                     ' A click in the column named H_ITEMCODE opens the item lookup and writes the
                     ' chosen code into the row's itemcode cell.
                     If UCase(DataGridView1.Columns(.CurrentCell.ColumnIndex).Name) = "H_ITEMCODE" Then
-                        DataGridView1.CurrentRow.Cells("itemcode").Value = HelpShow("itemcode", Me.Name, "", "itemcode", "")
+                        Dim res As String = HelpShow("itemcode", Me.Name, "", "itemcode", "")
+                        DataGridView1.CurrentRow.Cells("itemcode").Value = If(Len(Trim(res)) > 0, res, DataGridView1.CurrentRow.Cells("itemcode").Value & "")
                         ' This lookup does not filter on inactive, unlike the check after editing
                         ' the code. So a click can still load an inactive item's details.
                         mQuery = "Select * from icitems" & sYearTag & " "
@@ -113,7 +114,8 @@ Partial Public Class OEUpdtDC
 
                     ' F2 opens the same lookup, but only from the itemcode column itself.
                     If UCase(DataGridView1.Columns(.CurrentCell.ColumnIndex).Name) = "ITEMCODE" Then
-                        DataGridView1.CurrentRow.Cells("itemcode").Value = HelpShow("itemcode", Me.Name, "", "itemcode", "")
+                        Dim res As String = HelpShow("itemcode", Me.Name, "", "itemcode", "")
+                        DataGridView1.CurrentRow.Cells("itemcode").Value = If(Len(Trim(res)) > 0, res, DataGridView1.CurrentRow.Cells("itemcode").Value & "")
                     End If
                     .Focus()
                 End With
@@ -139,11 +141,13 @@ Partial Public Class OEUpdtDC
 
                         Dim dt As DataTable = getdata(dsnCompType, dsnCompStr, mQuery)
                         txtMessage.Text = " "
-                        ' The description and quantity are cleared before the new item is looked
+                        ' The description and quantities are cleared before the new item is looked
                         ' up. This way an invalid code leaves no trace of the previous item, and
                         ' the highlight below resets to white.
                         DataGridView1.CurrentRow.Cells("itemdesc").Value = " "
                         DataGridView1.CurrentRow.Cells("qty").Value = 0
+                        DataGridView1.CurrentRow.Cells("qtyc").Value = 0
+                        DataGridView1.CurrentRow.Cells("qtyp").Value = 0
                         If dt.Rows.Count <= 0 Then
                             If Len(Trim(DataGridView1.CurrentRow.Cells("itemcode").Value)) > 0 Then
                                 txtMessage.Text = "Invalid Code, please enter a valid one!"

@@ -221,7 +221,7 @@ Partial Public Class OEUpdtDC
                     If dtTemp.Rows.Count >= 1 Then
                         ' A NULL iscancel counts as not cancelled; any value above 0 shows the
                         ' cancelled marker.
-                        isCancel.Visible = IIf(IsDBNull(dtTemp.Rows(0).Item("iscancel")), False, IIf(dtTemp.Rows(0).Item("iscancel") <= 0, False, True))
+                        isCancel.Visible = If(IsDBNull(dtTemp.Rows(0).Item("iscancel")), False, If(dtTemp.Rows(0).Item("iscancel") <= 0, False, True))
                         vochno.Text = IIf(IsDBNull(dtTemp.Rows(0).Item("vochno")) = True, "", dtTemp.Rows(0).Item("vochno"))
                         vochdate.Value = Format(dtTemp.Rows(0).Item("vochdate"), sDTDefaultFMT).ToString
                         squoteno.Text = IIf(IsDBNull(dtTemp.Rows(0).Item("squoteno")) = True, "", dtTemp.Rows(0).Item("squoteno"))

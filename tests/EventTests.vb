@@ -40,6 +40,10 @@ Public Class EventTests
             s.Pick("vochno", "")
             s.Click("cmdFind")
             Assert.Equal(StoredDc, s.Text("vochno"))
+            s.Exec("update glmast set iscancel=null")
+            s.Pick("vochno", StoredDc)
+            s.Click("cmdFind")
+            Assert.True(s.Enabled("cmdEdt"))
         End Using
     End Sub
 

@@ -52,7 +52,7 @@ Public Class ScreenTests
             Dim dc = "vochtype='DC' and vochno='26/RT-MS/0001'"
             Assert.Equal("PO-9", s.Query("select refno from glmast where " & dc).Rows(0)(0))
             Assert.Equal("101:30:1500|102:10:800", s.Rows("select itemcode,qty,costamnt from ictran where " & dc & " order by tranno"))
-            Assert.Equal("B-T01:30|B-S01:10", s.Rows("select batchid,batchqty from icbatchtran where " & dc & " order by itemcode"))
+            Assert.Equal("1:B-T01:30|2:B-S01:10", s.Rows("select tranno,batchid,batchqty from icbatchtran where " & dc & " order by itemcode"))
             Assert.Equal("5101:2300:0|1301:0:2300", s.Rows("select acctcode,dramount,cramount from gltran where " & dc & " order by tranno"))
             Assert.True(s.Enabled("cmdEdt"))
         End Using
@@ -112,6 +112,23 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
+    Public Sub SaveAndCancelUseTheYearsTables()
+        Using s As New Screen()
+            s.Exec("rename table glmast to glmast26, ictran to ictran26, icitems to icitems26, glaccts to glaccts26, gltran to gltran26, icbatchmast to icbatchmast26, icbatchtran to icbatchtran26")
+            sYearTag = "26"
+            NewDc(s, "C002", {"102", "1", "0"})
+            s.Click("cmdSav")
+            Assert.Empty(s.Seen)
+            Dim dc = "vochtype='DC' and vochno='26/RT-MS/0001'"
+            Assert.Equal("C002:Beta Traders", s.Rows("select corrcode,prtyname from glmast26 where " & dc))
+            Assert.Equal("B-S01:10", s.Rows("select batchid,batchqty from icbatchtran26 where " & dc))
+            s.Reply("Yes") : s.Reply("OK")
+            s.Click("cmdDel")
+            Assert.Equal("102:-10", s.Rows("select itemcode,stockqty from icitemstock where " & dc))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ItemCodeIsCheckedAndCartonsMakeTheQuantity()
         Using s As New Screen()
             NewDc(s, "C001")
@@ -125,6 +142,11 @@ Public Class ScreenTests
             s.Type(0, "qtyp", "5")
             Assert.Equal(41.0, CDbl(s.Grid.Rows(0).Cells("qty").Value))
             Assert.Equal("41", s.Text("tqty"))
+            s.Type(0, "itemcode", "102")
+            Assert.Equal("0:0:0:0", String.Join(":", s.Grid.Rows(0).Cells("qtyc").Value, s.Grid.Rows(0).Cells("qtyp").Value, s.Grid.Rows(0).Cells("qty").Value, s.Text("tqty")))
+            s.Type(0, "itemcode", "101")
+            s.Type(0, "qtyc", "3")
+            s.Type(0, "qtyp", "5")
             s.Ctl(Of Button)("BDel1").PerformClick()
             Assert.Equal("0", s.Text("tqty"))
 

@@ -1,5 +1,5 @@
 -- The tables and columns that the DC screen reads and writes (MariaDB, lower_case_table_names=1).
--- glmast's audit dates are text: the screen writes '' and 'yyyyMMdd hh:mm' into them.
+-- glmast's audit dates are text: the screen writes '' and 'yyyyMMdd HH:mm' into them.
 -- Store and sales unit codes are double, the type of Val(code) by which the screen selects them in its lists.
 create table adbranch (brancode int primary key, branname varchar(50), iscancel int default 0);
 create table adsetup (systchck varchar(8), dcdebitacct varchar(15), dccreditacct varchar(15));
