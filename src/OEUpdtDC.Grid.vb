@@ -293,11 +293,11 @@ Partial Public Class OEUpdtDC
         On Error Resume Next
         tqty.Text = 0
         mtranno = 0
-        For mLastrow = 0 To DataGridView1.Rows.Count - 1
+        For mRow = 0 To DataGridView1.Rows.Count - 1
             mtranno = mtranno + 1
             ' The running sum is kept in the text box itself, so each step reads the box back
             ' through Val.
-            tqty.Text = Val(tqty.Text) + Val(DataGridView1.Rows.Item(mLastrow).Cells("qty").Value)
+            tqty.Text = Val(tqty.Text) + Val(DataGridView1.Rows.Item(mRow).Cells("qty").Value)
         Next
         On Error GoTo 0
     End Sub

@@ -13,7 +13,7 @@ Partial Public Class OEUpdtDC
     ''' what unlocks location and sales unit in ActiForm.
     ''' </summary>
     Dim AddMode As VariantType
-    Dim misErrors As VariantType
+    Dim misErrors As Integer
 
     Dim mQuery As String
     Dim mErrMessage As String
@@ -193,7 +193,7 @@ Partial Public Class OEUpdtDC
             Dim mMessage As Object = MsgBox("Are You Sure, Cancel this document ?", vbYesNo, "Question")
 
             If mMessage = vbYes Then
-                misErrors = VariantType.Empty
+                misErrors = 0
                 mErrMessage = ""
                 '-----------------------------------------------------------
                 mQuery = "Update ictran" & sYearTag & " set "

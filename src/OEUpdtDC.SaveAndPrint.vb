@@ -5,10 +5,10 @@ Imports CrystalDecisions.ReportSource
 Partial Public Class OEUpdtDC
     Inherits System.Windows.Forms.Form
 
-    Private Sub cmdsav_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSav.Click
+    Private Sub cmdSav_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSav.Click
         Dim dtc As DataTable
         Dim mvochnopref As String
-        Dim mstockqty As Double
+        Dim mlinetranno As Double
         Dim dtg As DataTable
 
         '*********************************************************
@@ -211,12 +211,12 @@ Partial Public Class OEUpdtDC
                 Else
                     '***********************************************************************************
                     '***********************************************************************************
-                    Dim vstk, mrate, msurat As Double
-                    vstk = 0
-                    vstk = Val(DataGridView1.Rows(p).Cells("itemcode").Value)
-                    msurat = 0
+                    Dim vitemcode, mrate, mcostrate As Double
+                    vitemcode = 0
+                    vitemcode = Val(DataGridView1.Rows(p).Cells("itemcode").Value)
+                    mcostrate = 0
                     mrate = 0
-                    msurat = GetCostRate(Val(brancode.Text), vstk, vochtype.Text, vochno.Text)
+                    mcostrate = GetCostRate(Val(brancode.Text), vitemcode, vochtype.Text, vochno.Text)
                     '***********************************************************************************
                     '***********************************************************************************
                     sbatch = ""
@@ -275,14 +275,14 @@ Partial Public Class OEUpdtDC
                     sTranQuery = sTranQuery & "0,"  'netamnt
                     sTranQuery = sTranQuery & "1,"
                     sTranQuery = sTranQuery & "" & Val(DataGridView1.Rows(p).Cells("qty").Value) * -1 & ","
-                    sTranQuery = sTranQuery & "" & msurat & ","
-                    sTranQuery = sTranQuery & "" & Math.Round(Val(DataGridView1.Rows(p).Cells("qty").Value) * msurat, 2) & ","
+                    sTranQuery = sTranQuery & "" & mcostrate & ","
+                    sTranQuery = sTranQuery & "" & Math.Round(Val(DataGridView1.Rows(p).Cells("qty").Value) * mcostrate, 2) & ","
                     sTranQuery = sTranQuery & "1,"
                     sTranQuery = sTranQuery & "'C',-1,"
                     sTranQuery = sTranQuery & "0,"
                     sTranQuery = sTranQuery & "0,"
                     sTranQuery = sTranQuery & "" & Val(DataGridView1.Rows(p).Cells("qty").Value) & ","
-                    sTranQuery = sTranQuery & "" & Math.Round(Val(DataGridView1.Rows(p).Cells("qty").Value) * msurat, 2) & ","
+                    sTranQuery = sTranQuery & "" & Math.Round(Val(DataGridView1.Rows(p).Cells("qty").Value) * mcostrate, 2) & ","
                     If IsDBNull(DataGridView1.Rows(p).Cells("sqtno").Value) Then
                         sTranQuery = sTranQuery & "'',"
                     Else
@@ -367,14 +367,14 @@ Partial Public Class OEUpdtDC
             dtg = getdata(dsnCompType, dsnCompStr, mQuery)
             For r = 0 To dtg.Rows.Count - 1
                 If Not IsDBNull(dtg.Rows(r).Item("itemcode")) Then
-                    Dim myitem, myqty, msurat, mtranno As Double
+                    Dim myitem, myqty, mcostrate, mtranno As Double
                     Dim sbatchid As String
                     myitem = 0
                     myqty = 0
-                    msurat = 0
+                    mcostrate = 0
                     mtranno = 0
                     sbatchid = ""
-                    mstockqty = 0
+                    mlinetranno = 0
 
                     If IsDBNull(dtg.Rows(r).Item("itemcode")) Then
                     Else
@@ -384,11 +384,11 @@ Partial Public Class OEUpdtDC
                     Else
                         myqty = Val(dtg.Rows(r).Item("QTY"))
                     End If
-                    msurat = GetCostRate(Val(brancode.Text), myitem, vochtype.Text, vochno.Text)
-                    mstockqty = 0
+                    mcostrate = GetCostRate(Val(brancode.Text), myitem, vochtype.Text, vochno.Text)
+                    mlinetranno = 0
                     If IsDBNull(dtg.Rows(r).Item("tranno")) Then
                     Else
-                        mstockqty = Val(dtg.Rows(r).Item("tranno"))
+                        mlinetranno = Val(dtg.Rows(r).Item("tranno"))
                     End If
 
                     '*** (1) Find GRN Stock masters.*****************************************
@@ -440,7 +440,7 @@ Partial Public Class OEUpdtDC
                             mQuery = mQuery & "tranno,locacode,itemcode,batchid,batchqty,drcrsign,iscancel) "
                             mQuery = mQuery & "Values(" & Val(brancode.Text) & ",'" & Replace(vochtype.Text, "'", "''") & "','" & Replace(vochno.Text, "'", "''") & "',"
                             mQuery = mQuery & "'" & Format(vochdate.Value, "yyyy/MM/dd").ToString & "',"
-                            mQuery = mQuery & "" & mstockqty & "," & Val(locacode.Text) & "," & myitem & ",'" & Replace(sbatchid, "'", "''") & "',"
+                            mQuery = mQuery & "" & mlinetranno & "," & Val(locacode.Text) & "," & myitem & ",'" & Replace(sbatchid, "'", "''") & "',"
                             mQuery = mQuery & "" & mbtchqty & ",-1,"
                             mQuery = mQuery & "0)"
                             mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)
@@ -462,7 +462,7 @@ Partial Public Class OEUpdtDC
                         mQuery = mQuery & "tranno,locacode,itemcode,batchid,batchqty,drcrsign,iscancel) "
                         mQuery = mQuery & "Values(" & Val(brancode.Text) & ",'" & Replace(vochtype.Text, "'", "''") & "','" & Replace(vochno.Text, "'", "''") & "',"
                         mQuery = mQuery & "'" & Format(vochdate.Value, "yyyy/MM/dd").ToString & "',"
-                        mQuery = mQuery & "" & mstockqty & "," & Val(locacode.Text) & "," & myitem & ",'no-batch',"
+                        mQuery = mQuery & "" & mlinetranno & "," & Val(locacode.Text) & "," & myitem & ",'no-batch',"
                         mQuery = mQuery & "" & myqty & ",-1,"
                         mQuery = mQuery & "0)"
                         mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery)

@@ -76,7 +76,7 @@ Partial Public Class OEUpdtDC
         ' For a SplitContainer, Result stays False and the base handler is not called.
         Return Result
     End Function
-    Private Sub OEUpdtSLS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub OEUpdtDC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim sFileName As String
         Dim sFileDetails As String = ""
         Dim sFullName As String
@@ -135,12 +135,12 @@ Partial Public Class OEUpdtDC
         End If
     End Sub
     Private Sub BindLocations()
-        Dim dtsaleper As New DataTable
-        dtsaleper = ICModule.GetLocations()
+        Dim dtLocations As New DataTable
+        dtLocations = ICModule.GetLocations()
         locadesc.DisplayMember = "locadesc"
         locadesc.ValueMember = "locacode"
-        locadesc.DataSource = dtsaleper.DefaultView
-        If dtsaleper.Rows.Count >= 1 Then
+        locadesc.DataSource = dtLocations.DefaultView
+        If dtLocations.Rows.Count >= 1 Then
             locadesc.SelectedIndex = 0
         End If
         ' If CStr cannot convert the selected value, for example DBNull, locacode keeps its old
@@ -150,12 +150,12 @@ Partial Public Class OEUpdtDC
         On Error GoTo 0
     End Sub
     Private Sub BindSalesUnits()
-        Dim dtsaleper As New DataTable
-        dtsaleper = GLModule.GetSalesUnits()
+        Dim dtSalesUnits As New DataTable
+        dtSalesUnits = GLModule.GetSalesUnits()
         sunitdesc.DisplayMember = "sunitdesc"
         sunitdesc.ValueMember = "sunitcode"
-        sunitdesc.DataSource = dtsaleper.DefaultView
-        If dtsaleper.Rows.Count >= 1 Then
+        sunitdesc.DataSource = dtSalesUnits.DefaultView
+        If dtSalesUnits.Rows.Count >= 1 Then
             sunitdesc.SelectedIndex = 0
         End If
         ' If CStr cannot convert the selected value, sunitcode keeps its old text instead of
