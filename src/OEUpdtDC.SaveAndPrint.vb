@@ -87,9 +87,6 @@ Partial Public Class OEUpdtDC
                 '***********************************************************************************
                 '***********************************************************************************
                 Dim xitmcde, xloccde, bstk As Double
-                xitmcde = 0
-                xloccde = 0
-                bstk = 0
                 xitmcde = Val(DataGridView1.Rows(kk).Cells("itemcode").Value)
                 xloccde = Val(locacode.Text)
                 bstk = GetStock(xitmcde, xloccde)
@@ -113,7 +110,6 @@ Partial Public Class OEUpdtDC
         spercode.Text = CStr(sperdesc.SelectedValue)
         Dim xdate As String = Format(vochdate.Value, "yyyyMMdd")
         Dim xlastpostdate As String = ""
-        xlastpostdate = ""
         xlastpostdate = getitem(dsnCompType, dsnCompStr, "select max(postdate) as postdate from adposting ")
         If IsDBNull(xlastpostdate) Then
         ElseIf Len(Trim(xlastpostdate)) <= 0 Then
@@ -161,7 +157,7 @@ Partial Public Class OEUpdtDC
         '**************************************************************************
         If Len(Trim(mErrMessage)) <= 0 Then
             mQuery = "Update glmast" & sYearTag & " Set "
-            mQuery = mQuery & "vochdate='" & Format(vochdate.Value, "yyyy/MM/dd").ToString & "',"
+            mQuery = mQuery & "vochdate='" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
             mQuery = mQuery & "locacode=" & Val(locacode.Text) & ","
             mQuery = mQuery & "locadesc='" & Trim(Replace(locadesc.Text, "'", "''")) & "',"
             mQuery = mQuery & "locaprefix='" & Replace(locaprefix.Text, "'", "''") & "',"
@@ -211,11 +207,8 @@ Partial Public Class OEUpdtDC
                 Else
                     '***********************************************************************************
                     '***********************************************************************************
-                    Dim vitemcode, mrate, mcostrate As Double
-                    vitemcode = 0
+                    Dim vitemcode, mcostrate As Double
                     vitemcode = Val(DataGridView1.Rows(p).Cells("itemcode").Value)
-                    mcostrate = 0
-                    mrate = 0
                     mcostrate = GetCostRate(Val(brancode.Text), vitemcode, vochtype.Text, vochno.Text)
                     '***********************************************************************************
                     '***********************************************************************************
@@ -234,7 +227,7 @@ Partial Public Class OEUpdtDC
                     sTranQuery = sTranQuery & "iscancel) "
                     sTranQuery = sTranQuery & "Values(" & Val(brancode.Text) & ",'" & Replace(vochtype.Text, "'", "''") & "','" & Replace(vochno.Text, "'", "''") & "',"
                     sTranQuery = sTranQuery & mtranno & ","
-                    sTranQuery = sTranQuery & "'" & Format(vochdate.Value, "yyyy/MM/dd").ToString & "',"
+                    sTranQuery = sTranQuery & "'" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                     sTranQuery = sTranQuery & "" & Val(locacode.Text) & ","
                     If IsDBNull(DataGridView1.Rows(p).Cells("itemcode").Value) Then
                         sTranQuery = sTranQuery & "0,"
@@ -367,14 +360,11 @@ Partial Public Class OEUpdtDC
             dtg = getdata(dsnCompType, dsnCompStr, mQuery)
             For r = 0 To dtg.Rows.Count - 1
                 If Not IsDBNull(dtg.Rows(r).Item("itemcode")) Then
-                    Dim myitem, myqty, mcostrate, mtranno As Double
+                    Dim myitem, myqty As Double
                     Dim sbatchid As String
                     myitem = 0
                     myqty = 0
-                    mcostrate = 0
-                    mtranno = 0
                     sbatchid = ""
-                    mlinetranno = 0
 
                     If IsDBNull(dtg.Rows(r).Item("itemcode")) Then
                     Else
@@ -384,7 +374,6 @@ Partial Public Class OEUpdtDC
                     Else
                         myqty = Val(dtg.Rows(r).Item("QTY"))
                     End If
-                    mcostrate = GetCostRate(Val(brancode.Text), myitem, vochtype.Text, vochno.Text)
                     mlinetranno = 0
                     If IsDBNull(dtg.Rows(r).Item("tranno")) Then
                     Else
@@ -416,10 +405,8 @@ Partial Public Class OEUpdtDC
                         '*** for each itemcode get the batch information only for insuff qty ***
 
                         sbatchid = ""
-                        Dim mbtchrate, mbtchqty, mbqty As Double
-                        mbtchrate = 0
+                        Dim mbtchqty As Double
                         mbtchqty = 0
-                        mbqty = 0
                         If IsDBNull(mbatchdetl.Rows(z).Item("batchid")) Then
                         Else
                             sbatchid = CStr(mbatchdetl.Rows(z).Item("batchid"))
@@ -439,7 +426,7 @@ Partial Public Class OEUpdtDC
                             mQuery = "Insert Into icbatchtran" & sYearTag & "(brancode,vochtype,vochno,vochdate,"
                             mQuery = mQuery & "tranno,locacode,itemcode,batchid,batchqty,drcrsign,iscancel) "
                             mQuery = mQuery & "Values(" & Val(brancode.Text) & ",'" & Replace(vochtype.Text, "'", "''") & "','" & Replace(vochno.Text, "'", "''") & "',"
-                            mQuery = mQuery & "'" & Format(vochdate.Value, "yyyy/MM/dd").ToString & "',"
+                            mQuery = mQuery & "'" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                             mQuery = mQuery & "" & mlinetranno & "," & Val(locacode.Text) & "," & myitem & ",'" & Replace(sbatchid, "'", "''") & "',"
                             mQuery = mQuery & "" & mbtchqty & ",-1,"
                             mQuery = mQuery & "0)"
@@ -461,7 +448,7 @@ Partial Public Class OEUpdtDC
                         mQuery = "Insert Into icbatchtran" & sYearTag & "(brancode,vochtype,vochno,vochdate,"
                         mQuery = mQuery & "tranno,locacode,itemcode,batchid,batchqty,drcrsign,iscancel) "
                         mQuery = mQuery & "Values(" & Val(brancode.Text) & ",'" & Replace(vochtype.Text, "'", "''") & "','" & Replace(vochno.Text, "'", "''") & "',"
-                        mQuery = mQuery & "'" & Format(vochdate.Value, "yyyy/MM/dd").ToString & "',"
+                        mQuery = mQuery & "'" & Format(vochdate.Value, "yyyy/MM/dd") & "',"
                         mQuery = mQuery & "" & mlinetranno & "," & Val(locacode.Text) & "," & myitem & ",'no-batch',"
                         mQuery = mQuery & "" & myqty & ",-1,"
                         mQuery = mQuery & "0)"

@@ -40,7 +40,7 @@ Partial Public Class OEUpdtDC
             Case Keys.Enter
                 ' The match is on the exact runtime type name, so a control of a derived type with
                 ' another name falls through to the default key handling.
-                Dim strActiveCtrlName As String = Me.ActiveControl.[GetType]().Name.Trim().ToString().ToUpper()
+                Dim strActiveCtrlName As String = Me.ActiveControl.GetType().Name.Trim().ToUpper()
                 If strActiveCtrlName = "NumericUpDown".ToUpper Then
                     ' Returning True swallows the Enter and the queued Tab moves focus to the next
                     ' control in tab order.
@@ -98,7 +98,7 @@ Partial Public Class OEUpdtDC
         CurRec = Nothing
         AddMode = Nothing
         vochtype.Text = sFormpara
-        mCurrDate = Format(Date.Now, sDTDefaultFMT).ToString
+        mCurrDate = Format(Date.Now, sDTDefaultFMT)
         Me.KeyPreview = True
         Me.cmdSwBranch.Visible = snoofbranches > 1
         Me.brancode.Text = sBranCode
@@ -125,8 +125,7 @@ Partial Public Class OEUpdtDC
         InitReco()
     End Sub
     Private Sub BindSalePersons()
-        Dim dtsaleper As New DataTable
-        dtsaleper = ICModule.GetSalePersons()
+        Dim dtsaleper As DataTable = ICModule.GetSalePersons()
         sperdesc.DisplayMember = "acctdesc"
         sperdesc.ValueMember = "acctcode"
         sperdesc.DataSource = dtsaleper.DefaultView
@@ -135,8 +134,7 @@ Partial Public Class OEUpdtDC
         End If
     End Sub
     Private Sub BindLocations()
-        Dim dtLocations As New DataTable
-        dtLocations = ICModule.GetLocations()
+        Dim dtLocations As DataTable = ICModule.GetLocations()
         locadesc.DisplayMember = "locadesc"
         locadesc.ValueMember = "locacode"
         locadesc.DataSource = dtLocations.DefaultView
@@ -150,8 +148,7 @@ Partial Public Class OEUpdtDC
         On Error GoTo 0
     End Sub
     Private Sub BindSalesUnits()
-        Dim dtSalesUnits As New DataTable
-        dtSalesUnits = GLModule.GetSalesUnits()
+        Dim dtSalesUnits As DataTable = GLModule.GetSalesUnits()
         sunitdesc.DisplayMember = "sunitdesc"
         sunitdesc.ValueMember = "sunitcode"
         sunitdesc.DataSource = dtSalesUnits.DefaultView
@@ -206,7 +203,7 @@ Partial Public Class OEUpdtDC
                 If AddMode = vbNull Then
                     ' "**NEW**" marks a document not yet saved.
                     Me.vochno.Text = "**NEW**"
-                    Me.vochdate.Value = Format(mCurrDate, sDTDefaultFMT).ToString
+                    Me.vochdate.Value = Format(mCurrDate, sDTDefaultFMT)
                     Me.locacode.Text = CStr(locadesc.SelectedValue)
                     ' Cancelled locations are skipped, so a cancelled code gives an empty prefix.
                     Me.locaprefix.Text = getitem(dsnCompType, dsnCompStr, "select top 1 isnull(locaprefix,'') as locaprefix from icloca where isnull(iscancel,0)<=0 and locacode=" & Val(Me.locacode.Text) & "")
@@ -223,7 +220,7 @@ Partial Public Class OEUpdtDC
                         ' cancelled marker.
                         isCancel.Visible = If(IsDBNull(dtTemp.Rows(0).Item("iscancel")), False, If(dtTemp.Rows(0).Item("iscancel") <= 0, False, True))
                         vochno.Text = IIf(IsDBNull(dtTemp.Rows(0).Item("vochno")) = True, "", dtTemp.Rows(0).Item("vochno"))
-                        vochdate.Value = Format(dtTemp.Rows(0).Item("vochdate"), sDTDefaultFMT).ToString
+                        vochdate.Value = Format(dtTemp.Rows(0).Item("vochdate"), sDTDefaultFMT)
                         squoteno.Text = IIf(IsDBNull(dtTemp.Rows(0).Item("squoteno")) = True, "", dtTemp.Rows(0).Item("squoteno"))
                         corrcode.Text = IIf(IsDBNull(dtTemp.Rows(0).Item("corrcode")) = True, "", dtTemp.Rows(0).Item("corrcode"))
                         prtyname.Text = IIf(IsDBNull(dtTemp.Rows(0).Item("prtyname")) = True, "", dtTemp.Rows(0).Item("prtyname"))
