@@ -65,15 +65,8 @@ Partial Public Class OEUpdtDC
         stockqty.Visible = AddMode >= 1
         remarks.ReadOnly = AddMode < 1
 
-        itemdesc.Visible = AddMode >= 1
-        itemcode.Visible = AddMode >= 1
-        txtstockqty.Visible = AddMode >= 1
-        stockqty.Visible = AddMode >= 1
-
         txtpkngunit.Visible = AddMode >= 1 : txtpacksize.Visible = AddMode >= 1 : txtmeasunit.Visible = AddMode >= 1
         pkngunit.Visible = AddMode >= 1 : packsize.Visible = AddMode >= 1 : measunit.Visible = AddMode >= 1
-        txtpacksize.Visible = AddMode >= 1 : txtmeasunit.Visible = AddMode >= 1 : txtpkngunit.Visible = AddMode >= 1
-        packsize.Visible = AddMode >= 1 : pkngunit.Visible = AddMode >= 1 : measunit.Visible = AddMode >= 1
 
         DataGridView1.ReadOnly = AddMode < 1
         BAdd1.Enabled = AddMode >= 1
@@ -186,7 +179,6 @@ Partial Public Class OEUpdtDC
         TabControl1.SelectedTab = TabPage1
 
         If AddMode = VariantType.Empty Then
-            Dim Dt As Date = vochdate.Value
             ' While misErrors is above 0, the click returns without prompting or changing
             ' anything. It is reset only after the user confirms.
             If misErrors > 0 Then Exit Sub
