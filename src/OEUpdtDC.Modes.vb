@@ -163,7 +163,6 @@ Partial Public Class OEUpdtDC
             CurRec = VariantType.Empty
 
             InitReco()
-        Else
         End If
     End Sub
 

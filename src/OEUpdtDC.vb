@@ -85,7 +85,6 @@ Partial Public Class OEUpdtDC
         ' When the assembly file is not found, the caption shows "Rel. " with no timestamp.
         If File.Exists(sComponentPath + "\" + sFullName) Then
             sFileDetails = CStr(File.GetLastWriteTime(sComponentPath + "\" + sFullName))
-        Else
         End If
         Me.Text = sMenudesc + " @ " + sCompName + " (" + sUserId + ") " + "Rel. " + sFileDetails
         ' Each position of sAccess is a flag for add, edit, delete and print; a string too short
